@@ -45,7 +45,7 @@ Imports System.Drawing.Drawing2D
     Private m_Positions As Single() = {0.0F, 0.1F, 0.3F, 0.4F, 0.5F, 0.6F, 0.7F, 0.8F, 1.0F}
     Private m_Font As Font = New Font("Tahoma", 11, FontStyle.Bold)
     Private m_Theme As AnalogClock.Themes
-    Private m_Mask As Masks
+    Private m_Mask As Masks = Masks.None
     Private m_Color, m_ColorLight, m_ColorDark As Color
     Private m_DotColor As Color = Color.Black
     Private bmp As Bitmap = Nothing
