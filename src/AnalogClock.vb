@@ -159,7 +159,9 @@ Imports System.Drawing.Drawing2D
         CType(ellipse2, LinearGradientBrush).Blend = m_blend
         e.Graphics.FillEllipse(ellipse1, shadow)
         e.Graphics.FillEllipse(ellipse2, gRect)
-        e.Graphics.DrawEllipse(New Pen(Color.FromArgb(100, m_ColorLight), 2), gRect)
+        Using pn As New Pen(Color.FromArgb(100, m_ColorLight), 2)
+            e.Graphics.DrawEllipse(pn, gRect)
+        End Using
         ' The same brush is reused for the bulge with new colours. This must come after the
         ' gRect fill and outline, or those would take the darker colours.
         CType(ellipse2, LinearGradientBrush).LinearColors = {Color.FromArgb(95, 0, 0, 0), m_Color}
@@ -176,15 +178,24 @@ Imports System.Drawing.Drawing2D
         ' 12 o'clock dot.
         If Not bmp Is Nothing Then
             Using t = New TextureBrush(bmp)
-                Dim targetBounds As GraphicsPath = GetImagePath(GetRectangle(path.GetBounds))
-                e.Graphics.DrawImage(bmp, GetRectangle(targetBounds.GetBounds))
+                Using targetBounds As GraphicsPath = GetImagePath(GetRectangle(path.GetBounds))
+                    e.Graphics.DrawImage(bmp, GetRectangle(targetBounds.GetBounds))
+                End Using
             End Using
         End If
         ' The paint order sets the layering. The image is drawn first, then the dots over it,
         ' then the glass highlight over both, and the hands last on top.
-        e.Graphics.FillPath(New SolidBrush(m_DotColor), path)
+        Using dotBrush As New SolidBrush(m_DotColor)
+            e.Graphics.FillPath(dotBrush, path)
+        End Using
         e.Graphics.FillPath(ellipse4, ellipse5)
         DrawHoursMinutesSeconds(e, r)
+        ellipse1.Dispose()
+        ellipse2.Dispose()
+        ellipse3.Dispose()
+        ellipse4.Dispose()
+        ellipse5.Dispose()
+        path.Dispose()
         GC.Collect()
     End Sub
 
@@ -192,9 +203,11 @@ Imports System.Drawing.Drawing2D
         'Set center point of clock
         e.Graphics.TranslateTransform((Rect.X + Rect.Width) / 2, (Rect.Y + Rect.Height) / 2, MatrixOrder.Append)
         Dim hrAngle, minAngle, secAngle As Single
-        Dim hr As Integer = DateTime.Now.Hour
-        Dim mn As Integer = DateTime.Now.Minute
-        Dim sc As Integer = DateTime.Now.Second
+        ' The time is read once, so all three hands show the same instant.
+        Dim nowTime As DateTime = DateTime.Now
+        Dim hr As Integer = nowTime.Hour
+        Dim mn As Integer = nowTime.Minute
+        Dim sc As Integer = nowTime.Second
         'Hour Hand
         Dim hourLength As Integer = (Rect.Width / 4)
         Dim hourHand(3) As Point
@@ -241,6 +254,11 @@ Imports System.Drawing.Drawing2D
         e.Graphics.DrawLine(p, start, [end])
         ' The translation is removed so later drawing on this Graphics is not offset.
         e.Graphics.ResetTransform()
+        bru.Dispose()
+        bru1.Dispose()
+        p.Dispose()
+        g.Dispose()
+        h.Dispose()
         GC.Collect()
     End Sub
 
