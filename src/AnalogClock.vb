@@ -12,7 +12,7 @@ Imports System.Drawing.Drawing2D
 
 #Region "Enums"
 
-    Public Enum [Themes] As Integer
+    Public Enum Themes As Integer
         Aqua = 0
         Blue = 1
         Brass = 2
@@ -24,7 +24,7 @@ Imports System.Drawing.Drawing2D
         Red = 8
     End Enum
 
-    Public Enum [Masks] As Integer
+    Public Enum Masks As Integer
         Circular = 0
         DiagonalLeft = 1
         DiagonalRight = 2
