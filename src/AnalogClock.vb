@@ -144,19 +144,19 @@ Imports System.Drawing.Drawing2D
         ' client circle. Each one is drawn over the previous.
         Dim shadow As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 5, center.Y - (ClientRectangle.Height / 2) + 5, center.X + (ClientRectangle.Width / 2) - 5, center.Y + (ClientRectangle.Height / 2) - 5)
         Dim path As GraphicsPath
-        Dim ellipse1, ellipse2, ellipse3, ellipse4 As Brush
+        Dim ellipse1, ellipse2, ellipse3, ellipse4 As LinearGradientBrush
         Dim gRect As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 10, center.Y - (ClientRectangle.Height / 2) + 10, center.X + (ClientRectangle.Width / 2) - 10, center.Y + (ClientRectangle.Height / 2) - 10)
         Dim ellipse5 As GraphicsPath
         Dim innerEllipseRect As Rectangle
         Dim bulge As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 12, center.Y - (ClientRectangle.Height / 2) + 12, center.X + (ClientRectangle.Width / 2) - 12, center.Y + (ClientRectangle.Height / 2) - 12)
         innerEllipseRect = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 15, center.Y - (ClientRectangle.Height / 2) + 15, center.X + (ClientRectangle.Width / 2) - 15, center.Y + (ClientRectangle.Height / 2) - 15)
         ellipse1 = New LinearGradientBrush(r, Color.FromArgb(0, 0, 0), m_Color, 90.0F, False)
-        CType(ellipse1, LinearGradientBrush).Blend = m_blend
-        CType(ellipse1, LinearGradientBrush).LinearColors = {Color.FromArgb(0, 0, 0), m_Color}
+        ellipse1.Blend = m_blend
+        ellipse1.LinearColors = {Color.FromArgb(0, 0, 0), m_Color}
         ellipse2 = New LinearGradientBrush(gRect, Color.FromArgb(84, m_ColorLight), Color.FromArgb(255, m_ColorDark), 180.0F, True)
-        CType(ellipse2, LinearGradientBrush).Blend = m_blend
+        ellipse2.Blend = m_blend
         ellipse3 = New LinearGradientBrush(innerEllipseRect, Color.FromArgb(84, m_ColorLight), Color.FromArgb(64, m_ColorDark), 90.0F, True)
-        CType(ellipse2, LinearGradientBrush).Blend = m_blend
+        ellipse2.Blend = m_blend
         e.Graphics.FillEllipse(ellipse1, shadow)
         e.Graphics.FillEllipse(ellipse2, gRect)
         Using pn As New Pen(Color.FromArgb(100, m_ColorLight), 2)
@@ -164,15 +164,15 @@ Imports System.Drawing.Drawing2D
         End Using
         ' The same brush is reused for the bulge with new colours. This must come after the
         ' gRect fill and outline, or those would take the darker colours.
-        CType(ellipse2, LinearGradientBrush).LinearColors = {Color.FromArgb(95, 0, 0, 0), m_Color}
+        ellipse2.LinearColors = {Color.FromArgb(95, 0, 0, 0), m_Color}
         e.Graphics.FillEllipse(ellipse2, bulge)
-        CType(ellipse3, LinearGradientBrush).Blend = m_blend
+        ellipse3.Blend = m_blend
         e.Graphics.FillEllipse(ellipse3, innerEllipseRect)
         ' With Masks.None this path is a zero-size ellipse, so the highlight fill below draws
         ' nothing.
         ellipse5 = GetMaskPath(innerEllipseRect)
         ellipse4 = New LinearGradientBrush(gRect, Color.FromArgb(84, Color.White), Color.FromArgb(64, Color.White), 0.0F, True)
-        CType(ellipse4, LinearGradientBrush).Blend = m_blend
+        ellipse4.Blend = m_blend
         path = GetDotPath(innerEllipseRect)
         ' The picture is stretched into the bounds of that ellipse, which sits just inside the
         ' 12 o'clock dot.
