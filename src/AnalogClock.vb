@@ -150,9 +150,9 @@ Imports System.Drawing.Drawing2D
         Dim innerEllipseRect As Rectangle
         Dim bulge As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 12, center.Y - (ClientRectangle.Height / 2) + 12, center.X + (ClientRectangle.Width / 2) - 12, center.Y + (ClientRectangle.Height / 2) - 12)
         innerEllipseRect = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 15, center.Y - (ClientRectangle.Height / 2) + 15, center.X + (ClientRectangle.Width / 2) - 15, center.Y + (ClientRectangle.Height / 2) - 15)
-        ellipse1 = New LinearGradientBrush(r, Color.FromArgb(0, 0, 0), m_Color, 90.0F, False)
+        ellipse1 = New LinearGradientBrush(r, Color.Black, m_Color, 90.0F, False)
         ellipse1.Blend = m_blend
-        ellipse1.LinearColors = {Color.FromArgb(0, 0, 0), m_Color}
+        ellipse1.LinearColors = {Color.Black, m_Color}
         ellipse2 = New LinearGradientBrush(gRect, Color.FromArgb(84, m_ColorLight), Color.FromArgb(255, m_ColorDark), 180.0F, True)
         ellipse2.Blend = m_blend
         ellipse3 = New LinearGradientBrush(innerEllipseRect, Color.FromArgb(84, m_ColorLight), Color.FromArgb(64, m_ColorDark), 90.0F, True)
@@ -164,7 +164,7 @@ Imports System.Drawing.Drawing2D
         End Using
         ' The same brush is reused for the bulge with new colours. This must come after the
         ' gRect fill and outline, or those would take the darker colours.
-        ellipse2.LinearColors = {Color.FromArgb(95, 0, 0, 0), m_Color}
+        ellipse2.LinearColors = {Color.FromArgb(95, Color.Black), m_Color}
         e.Graphics.FillEllipse(ellipse2, bulge)
         ellipse3.Blend = m_blend
         e.Graphics.FillEllipse(ellipse3, innerEllipseRect)
@@ -230,7 +230,7 @@ Imports System.Drawing.Drawing2D
         hourHand(3) = New Point(Convert.ToInt32(hourLength * Math.Sin(hrAngle)), Convert.ToInt32(-hourLength * Math.Cos(hrAngle)))
 
         g.AddPolygon(hourHand)
-        Dim bru As New LinearGradientBrush(g.GetBounds, Color.FromArgb(0, 0, 0), m_ColorLight, 90.0F, False)
+        Dim bru As New LinearGradientBrush(g.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
         bru.Blend = m_blend
         e.Graphics.FillPath(bru, g)
         'Minute Hand
@@ -242,7 +242,7 @@ Imports System.Drawing.Drawing2D
         minuteHand(3) = New Point(Convert.ToInt32(l * Math.Sin(minAngle)), Convert.ToInt32(-l * Math.Cos(minAngle)))
 
         h.AddPolygon(minuteHand)
-        Dim bru1 As New LinearGradientBrush(h.GetBounds, Color.FromArgb(0, 0, 0), m_ColorLight, 90.0F, False)
+        Dim bru1 As New LinearGradientBrush(h.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
         bru1.Blend = m_blend
         e.Graphics.FillPath(bru1, h)
         ' The hub disc is drawn after both hands, so it covers their bases.
