@@ -177,10 +177,8 @@ Imports System.Drawing.Drawing2D
         ' The picture is stretched into the bounds of that ellipse, which sits just inside the
         ' 12 o'clock dot.
         If Not bmp Is Nothing Then
-            Using t = New TextureBrush(bmp)
-                Using targetBounds As GraphicsPath = GetImagePath(GetRectangle(path.GetBounds))
-                    e.Graphics.DrawImage(bmp, GetRectangle(targetBounds.GetBounds))
-                End Using
+            Using targetBounds As GraphicsPath = GetImagePath(GetRectangle(path.GetBounds))
+                e.Graphics.DrawImage(bmp, GetRectangle(targetBounds.GetBounds))
             End Using
         End If
         ' The paint order sets the layering. The image is drawn first, then the dots over it,
@@ -348,9 +346,7 @@ Imports System.Drawing.Drawing2D
     ''' round-half-to-even. For example, width 125 gives 62.5 → 62.
     ''' </summary>
     Private Function GetRectangleCenterPoint(ByVal Rect As Rectangle) As Point
-        Dim Center As New Point
-        Center = New Point(Rect.X + (Rect.Width / 2), Rect.Y + (Rect.Height / 2))
-        Return Center
+        Return New Point(Rect.X + (Rect.Width / 2), Rect.Y + (Rect.Height / 2))
     End Function
 
     ''' <summary>
@@ -364,9 +360,7 @@ Imports System.Drawing.Drawing2D
     ''' Each float field is rounded to Integer, the same way.
     ''' </summary>
     Private Function GetRectangle(ByVal rect As RectangleF) As Rectangle
-        Dim r As Rectangle
-        r = New Rectangle(rect.X, rect.Y, rect.Width, rect.Height)
-        Return r
+        Return New Rectangle(rect.X, rect.Y, rect.Width, rect.Height)
     End Function
 
     Private Function GetMaskPath(ByVal rect As Rectangle) As GraphicsPath
