@@ -19,7 +19,7 @@ Partial Public Class AnalogClock
         SuspendLayout()
         m_Timer.Interval = 1000
         m_Timer.Enabled = True
-        AddHandler m_Timer.Tick, New System.EventHandler(AddressOf TimerStart)
+        AddHandler m_Timer.Tick, New System.EventHandler(AddressOf TimerTick)
         ResumeLayout(False)
     End Sub
 

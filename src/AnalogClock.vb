@@ -135,7 +135,7 @@ Imports System.Drawing.Drawing2D
         ' The region is rebuilt on every paint, before GetControlRectangle is called below,
         ' because that method measures Region bounds. Moving this line after it would measure
         ' the previous region, or fail on first paint when Region is still Nothing.
-        Me.Region = New Region(SetRegion(ClientRectangle))
+        Me.Region = New Region(GetRegionPath(ClientRectangle))
         'Getting rectangle to draw
         Dim r As Rectangle = GetControlRectangle(e.Graphics)
         'Draw ellipse
@@ -143,10 +143,10 @@ Imports System.Drawing.Drawing2D
         ' The shadow, face, bulge and inner face are insets of 5, 10, 12 and 15 px from the
         ' client circle. Each one is drawn over the previous.
         Dim shadow As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 5, center.Y - (ClientRectangle.Height / 2) + 5, center.X + (ClientRectangle.Width / 2) - 5, center.Y + (ClientRectangle.Height / 2) - 5)
-        Dim path As GraphicsPath
+        Dim dotPath As GraphicsPath
         Dim ellipse1, ellipse2, ellipse3, ellipse4 As LinearGradientBrush
         Dim gRect As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 10, center.Y - (ClientRectangle.Height / 2) + 10, center.X + (ClientRectangle.Width / 2) - 10, center.Y + (ClientRectangle.Height / 2) - 10)
-        Dim ellipse5 As GraphicsPath
+        Dim maskPath As GraphicsPath
         Dim innerEllipseRect As Rectangle
         Dim bulge As Rectangle = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 12, center.Y - (ClientRectangle.Height / 2) + 12, center.X + (ClientRectangle.Width / 2) - 12, center.Y + (ClientRectangle.Height / 2) - 12)
         innerEllipseRect = Rectangle.FromLTRB(center.X - (ClientRectangle.Width / 2) + 15, center.Y - (ClientRectangle.Height / 2) + 15, center.X + (ClientRectangle.Width / 2) - 15, center.Y + (ClientRectangle.Height / 2) - 15)
@@ -170,30 +170,30 @@ Imports System.Drawing.Drawing2D
         e.Graphics.FillEllipse(ellipse3, innerEllipseRect)
         ' With Masks.None this path is a zero-size ellipse, so the highlight fill below draws
         ' nothing.
-        ellipse5 = GetMaskPath(innerEllipseRect)
+        maskPath = GetMaskPath(innerEllipseRect)
         ellipse4 = New LinearGradientBrush(gRect, Color.FromArgb(84, Color.White), Color.FromArgb(64, Color.White), 0.0F, True)
         ellipse4.Blend = m_blend
-        path = GetDotPath(innerEllipseRect)
+        dotPath = GetDotPath(innerEllipseRect)
         ' The picture is stretched into the bounds of that ellipse, which sits just inside the
         ' 12 o'clock dot.
         If Not bmp Is Nothing Then
-            Using targetBounds As GraphicsPath = GetImagePath(GetRectangle(path.GetBounds))
+            Using targetBounds As GraphicsPath = GetImagePath(GetRectangle(dotPath.GetBounds))
                 e.Graphics.DrawImage(bmp, GetRectangle(targetBounds.GetBounds))
             End Using
         End If
         ' The paint order sets the layering. The image is drawn first, then the dots over it,
         ' then the glass highlight over both, and the hands last on top.
         Using dotBrush As New SolidBrush(m_DotColor)
-            e.Graphics.FillPath(dotBrush, path)
+            e.Graphics.FillPath(dotBrush, dotPath)
         End Using
-        e.Graphics.FillPath(ellipse4, ellipse5)
+        e.Graphics.FillPath(ellipse4, maskPath)
         DrawHoursMinutesSeconds(e, r)
         ellipse1.Dispose()
         ellipse2.Dispose()
         ellipse3.Dispose()
         ellipse4.Dispose()
-        ellipse5.Dispose()
-        path.Dispose()
+        maskPath.Dispose()
+        dotPath.Dispose()
         GC.Collect()
     End Sub
 
@@ -264,7 +264,7 @@ Imports System.Drawing.Drawing2D
     ''' This runs on each timer tick, every 1000 ms, and only queues a repaint. The time is read
     ''' in the paint code.
     ''' </summary>
-    Private Sub TimerStart(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TimerTick(ByVal sender As Object, ByVal e As EventArgs)
         Invalidate()
     End Sub
 
@@ -335,7 +335,7 @@ Imports System.Drawing.Drawing2D
     End Sub
 
 #Region "HelperCode"
-    Private Function SetRegion(ByVal Rect As Rectangle) As GraphicsPath
+    Private Function GetRegionPath(ByVal Rect As Rectangle) As GraphicsPath
         Dim p As New GraphicsPath
         p.AddEllipse(Rect)
         Return p
@@ -441,8 +441,8 @@ Imports System.Drawing.Drawing2D
     Private Function GetImagePath(ByVal Rect As Rectangle) As GraphicsPath
         Dim p As New GraphicsPath
         Dim center As Point = GetRectangleCenterPoint(Rect)
-        Dim Size As Rectangle = Rectangle.FromLTRB(center.X - 15, center.Y - (Rect.Height / 2) + 15, center.X + 15, center.Y - (Rect.Height / 2) + 40)
-        p.AddEllipse(Size)
+        Dim ellipseRect As Rectangle = Rectangle.FromLTRB(center.X - 15, center.Y - (Rect.Height / 2) + 15, center.X + 15, center.Y - (Rect.Height / 2) + 40)
+        p.AddEllipse(ellipseRect)
         Return p
     End Function
 
