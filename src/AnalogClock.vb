@@ -209,8 +209,8 @@ Imports System.Drawing.Drawing2D
         'Hour Hand
         Dim hourLength As Integer = (Rect.Width / 4)
         Dim hourHand(3) As Point
-        Dim l As Integer = hourLength + 9              'Slight increase in length minute hand
-        Dim m As Integer = hourLength + 11              'Slight increase in length seconds hand
+        Dim minuteLength As Integer = hourLength + 9              'Slight increase in length minute hand
+        Dim secondLength As Integer = hourLength + 11              'Slight increase in length seconds hand
         ' Angles are in radians, measured clockwise from 12 o'clock. For example, 3:30:00
         ' gives hrAngle = 2π·3.5/12 ≈ 1.83 (105°). Hours 13 to 23 pass 2π, which Sin and Cos
         ' wrap. The minute angle includes the seconds fraction, while the second hand jumps 6°
@@ -218,7 +218,7 @@ Imports System.Drawing.Drawing2D
         secAngle = ((2 * Math.PI) * sc) / 60
         minAngle = ((2 * Math.PI) * (mn + (sc / 60))) / 60
         hrAngle = ((2 * Math.PI) * (hr + (mn / 60))) / 12
-        Dim g As New GraphicsPath
+        Dim hourPath As New GraphicsPath
         ' The tip is at (len·sin, −len·cos) because screen Y grows downward. The base points
         ' sit 5 px either side of the centre, across the hand. Points 0 and 3 are equal, so
         ' the polygon is a triangle.
@@ -227,27 +227,27 @@ Imports System.Drawing.Drawing2D
         hourHand(2) = New Point(Convert.ToInt32(5 * Math.Cos(hrAngle)), Convert.ToInt32(5 * Math.Sin(hrAngle)))
         hourHand(3) = New Point(Convert.ToInt32(hourLength * Math.Sin(hrAngle)), Convert.ToInt32(-hourLength * Math.Cos(hrAngle)))
 
-        g.AddPolygon(hourHand)
-        Dim bru As New LinearGradientBrush(g.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
+        hourPath.AddPolygon(hourHand)
+        Dim bru As New LinearGradientBrush(hourPath.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
         bru.Blend = m_blend
-        e.Graphics.FillPath(bru, g)
+        e.Graphics.FillPath(bru, hourPath)
         'Minute Hand
-        Dim h As New GraphicsPath
+        Dim minutePath As New GraphicsPath
         Dim minuteHand(3) As Point
-        minuteHand(0) = New Point(Convert.ToInt32(l * Math.Sin(minAngle)), Convert.ToInt32(-l * Math.Cos(minAngle)))
+        minuteHand(0) = New Point(Convert.ToInt32(minuteLength * Math.Sin(minAngle)), Convert.ToInt32(-minuteLength * Math.Cos(minAngle)))
         minuteHand(1) = New Point(Convert.ToInt32(-5 * Math.Cos(minAngle)), Convert.ToInt32(-5 * Math.Sin(minAngle)))
         minuteHand(2) = New Point(Convert.ToInt32(5 * Math.Cos(minAngle)), Convert.ToInt32(5 * Math.Sin(minAngle)))
-        minuteHand(3) = New Point(Convert.ToInt32(l * Math.Sin(minAngle)), Convert.ToInt32(-l * Math.Cos(minAngle)))
+        minuteHand(3) = New Point(Convert.ToInt32(minuteLength * Math.Sin(minAngle)), Convert.ToInt32(-minuteLength * Math.Cos(minAngle)))
 
-        h.AddPolygon(minuteHand)
-        Dim bru1 As New LinearGradientBrush(h.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
+        minutePath.AddPolygon(minuteHand)
+        Dim bru1 As New LinearGradientBrush(minutePath.GetBounds, Color.Black, m_ColorLight, 90.0F, False)
         bru1.Blend = m_blend
-        e.Graphics.FillPath(bru1, h)
+        e.Graphics.FillPath(bru1, minutePath)
         ' The hub disc is drawn after both hands, so it covers their bases.
         e.Graphics.FillEllipse(bru, -5, -5, 10, 10)
         Dim p As Pen = New Pen(Color.White, -1)
         Dim start As Point = New Point(0, 0)
-        Dim [end] As Point = New Point(Convert.ToInt32(m * Math.Sin(secAngle)), Convert.ToInt32(-m * Math.Cos(secAngle)))
+        Dim [end] As Point = New Point(Convert.ToInt32(secondLength * Math.Sin(secAngle)), Convert.ToInt32(-secondLength * Math.Cos(secAngle)))
 
         e.Graphics.DrawLine(p, start, [end])
         ' The translation is removed so later drawing on this Graphics is not offset.
@@ -255,8 +255,8 @@ Imports System.Drawing.Drawing2D
         bru.Dispose()
         bru1.Dispose()
         p.Dispose()
-        g.Dispose()
-        h.Dispose()
+        hourPath.Dispose()
+        minutePath.Dispose()
         GC.Collect()
     End Sub
 
